@@ -1,0 +1,4 @@
+Imports IxreLio.Classroom_Activity
+
+Partial Public Class Remote_Credential_Access_Info
+End Class
