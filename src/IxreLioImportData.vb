@@ -66,7 +66,7 @@ Friend NotInheritable Class IxreLioImportData
         _subSchoolSuffix = subSchoolSuffix
 
         Dim o = New ImportData With {.ClientIdentifier = IxreLioShared.CompanyCredentials.Identifier _
-                , .ClientCredentials = IxreLioShared.CompanyCredentials.Credentials _
+                , .ClientCredentials = IxreLioShared.CompanyCredentials.Credential _
                 , .DataSource = "Zalnevel MM " & IxreLioShared.MyVersion _
                 , .SubmissionDate = DateTime.Today _
                 }
@@ -240,7 +240,7 @@ Friend NotInheritable Class IxreLioImportData
             End If
 
 
-        ElseIf child.Status = ChildInfoStatus.Pending OrElse child.Status = ChildInfoStatus.Unknown Then
+        ElseIf child.Status = ChildInfoStatus.Pending OrElse child.Status = ChildInfoStatus.Unspecified Then
             ' This applies only to pending or unknown children. If a special food-program date is
             ' set and is later than the current enroll date, the current date moves up to it, as
             ' long as it is no more than 7 days ahead. Example: enroll date 30 days ago and

@@ -150,8 +150,8 @@ Friend NotInheritable Class StoredProcedures
 
             ' Data2 holds the hex text that Encrypt produced, with the record type as the key. The
             ' as-loaded copies let SaveCredentials detect an edit.
-            cred.d = StoredProcedures.Decrypt(newData.Data2, recordType)
-            cred.AsLoadedCredential = cred.d
+            cred.Credential = StoredProcedures.Decrypt(newData.Data2, recordType)
+            cred.AsLoadedCredential = cred.Credential
 
         End If
 
@@ -174,7 +174,7 @@ Friend NotInheritable Class StoredProcedures
 
             Dim updateNeeded As Boolean = False
 
-            If credentialInstance.d <> credentialInstance.AsLoadedCredential OrElse
+            If credentialInstance.Credential <> credentialInstance.AsLoadedCredential OrElse
                     credentialInstance.Identifier <> credentialInstance.AsLoadedIdentifier Then
 
                 updateNeeded = True
@@ -189,7 +189,7 @@ Friend NotInheritable Class StoredProcedures
 
                     ' A PK of -1 means no row is stored yet. A row is inserted only when at least
                     ' one of the two fields is non-empty.
-                    If credentialInstance.PK = -1 AndAlso (Not (credentialInstance.d = String.Empty) Or Not (credentialInstance.Identifier = String.Empty)) Then
+                    If credentialInstance.PK = -1 AndAlso (Not (credentialInstance.Credential = String.Empty) Or Not (credentialInstance.Identifier = String.Empty)) Then
 
                         da.Query = "G_ExtrasData_InsertRecord"
                         da.AddParameter("@ExtraID", 2) 'Catalog Access Credentials
@@ -197,18 +197,18 @@ Friend NotInheritable Class StoredProcedures
                         da.AddParameter("@SchoolID", -1)
                         da.AddParameter("@KeyValue", -1)
                         da.AddParameter("@Data1", credentialInstance.Identifier)
-                        da.AddParameter("@Data2", StoredProcedures.Encrypt(credentialInstance.d, recordType))
+                        da.AddParameter("@Data2", StoredProcedures.Encrypt(credentialInstance.Credential, recordType))
 
                         da.ExecuteNonQuery()
 
-                    ElseIf credentialInstance.PK <> -1 AndAlso credentialInstance.d = String.Empty AndAlso credentialInstance.Identifier = String.Empty Then
+                    ElseIf credentialInstance.PK <> -1 AndAlso credentialInstance.Credential = String.Empty AndAlso credentialInstance.Identifier = String.Empty Then
 
                         da.Query = "G_ExtrasData_DeleteRecord"
                         da.AddParameter("@ExtraDataID", credentialInstance.PK)
 
                         da.ExecuteNonQuery()
 
-                    ElseIf credentialInstance.PK <> -1 AndAlso (credentialInstance.d <> credentialInstance.AsLoadedCredential Or
+                    ElseIf credentialInstance.PK <> -1 AndAlso (credentialInstance.Credential <> credentialInstance.AsLoadedCredential Or
                         credentialInstance.Identifier <> credentialInstance.AsLoadedIdentifier) Then
 
                         da.Query = "G_ExtrasData_UpdateRecord"
@@ -218,7 +218,7 @@ Friend NotInheritable Class StoredProcedures
                         da.AddParameter("@SchoolID", -1)
                         da.AddParameter("@KeyValue", -1)
                         da.AddParameter("@Data1", credentialInstance.Identifier)
-                        da.AddParameter("@Data2", StoredProcedures.Encrypt(credentialInstance.d, recordType))
+                        da.AddParameter("@Data2", StoredProcedures.Encrypt(credentialInstance.Credential, recordType))
 
                         da.ExecuteNonQuery()
 

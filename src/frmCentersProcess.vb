@@ -440,7 +440,7 @@ Friend NotInheritable Class frmCentersProcess
     Private Sub UploadFile(localFile As FileInfo)
         Dim companyId = IxreLioShared.CompanyCredentials.Identifier
         Dim ftpId = IxreLioShared.FTPCredentials.Identifier
-        Dim ftpPw = IxreLioShared.FTPCredentials.Password
+        Dim ftpPw = IxreLioShared.FTPCredentials.Credential
 
         Dim uploadedFileName = IxreLioShared.CreateUploadFtpFileName(companyId)
         ShowFtpProgBar()
@@ -717,7 +717,7 @@ Friend NotInheritable Class frmCentersProcess
 
         '-- Make sure all credentials have already been set.
         Dim companyId = IxreLioShared.CompanyCredentials.Identifier
-        Dim companyPw = IxreLioShared.CompanyCredentials.Password
+        Dim companyPw = IxreLioShared.CompanyCredentials.Credential
         ' Empty credentials stop the run before anything is uploaded. Process stays disabled
         ' until a selection change re-enables it.
         If companyId = String.Empty OrElse companyPw = String.Empty Then
@@ -730,7 +730,7 @@ Friend NotInheritable Class frmCentersProcess
         End If
 
         Dim ftpId = IxreLioShared.FTPCredentials.Identifier
-        Dim ftpPw = IxreLioShared.FTPCredentials.Password
+        Dim ftpPw = IxreLioShared.FTPCredentials.Credential
         If ftpId = String.Empty OrElse ftpPw = String.Empty Then
             MessageBox.Show(Me, "The FTP Credentials have not been set." & vbCrLf & vbCrLf &
                          "Use the Configure Centers screen to set these values.",

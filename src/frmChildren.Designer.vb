@@ -160,7 +160,7 @@ Partial Class frmChildren
         DataGridViewCellStyle14.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
         Me.GridView1.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle14
         Me.GridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.GridView1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colMinuteNenuChildIdentifier, Me.colDisplayName, Me.colEnrollmentStatus, Me.colEnrollDate, Me.colExtrasDataData1, Me.colSchoolID, Me.colPersonId, Me.colChildSchoolId, Me.colFirstName, Me.colLastName, Me.colMiddleName, Me.colDOB, Me.colExtrasDataPk, Me.colExtrasDataKeyValue, Me.colAsLoadedExtrasDataData1, Me.colExtrasDataPaperworkPk, Me.colExtrasDataPaperworkData1, Me.colAsLoadedExtrasPaperworkData1})
+        Me.GridView1.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.colSchoolID, Me.colPersonId, Me.colChildSchoolId, Me.colFirstName, Me.colLastName, Me.colMiddleName, Me.colDisplayName, Me.colDOB, Me.colExtrasDataPk, Me.colExtrasDataKeyValue, Me.colExtrasDataData1, Me.colAsLoadedExtrasDataData1, Me.colMinuteNenuChildIdentifier, Me.colExtrasDataPaperworkPk, Me.colExtrasDataPaperworkData1, Me.colAsLoadedExtrasPaperworkData1, Me.colEnrollmentStatus, Me.colEnrollDate})
         Me.GridView1.Location = New System.Drawing.Point(15, 44)
         Me.GridView1.Name = "GridView1"
         Me.GridView1.RowHeadersVisible = False
