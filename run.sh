@@ -1,10 +1,22 @@
 #!/usr/bin/env bash
-# Builds IxreLio and starts it under Mono the way its host does: IxreLio.exe "<connection string>" <userId> <schoolId>.
-# Usage: ./run.sh <userId> <schoolId> [connection string]
+# Starts IxreLio under Mono the way its host does (IxreLio.exe "<connection string>" <userId> <schoolId>),
+# after building it and bringing up the stand-ins in stubs/ on 127.0.0.1.
+# Usage: ./run.sh <userId> <schoolId> ["<connection string>"]   (no connection string: the database stand-in)
+#        ./run.sh --reset ...   starts the database stand-in again from its seed.
 set -euo pipefail
 cd "$(dirname "$0")"
-dotnet build src/IxreLio.vbproj -v q -nologo >/dev/null
-bin=src/bin/Debug/net48
+reset=""; if [ "${1:-}" = "--reset" ]; then reset=--reset; shift; fi
+dotnet build IxreLio.slnx -v q -nologo >/dev/null
 export MONO_IOMAP=all
-if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$bin/IxreLio.exe" "${3:-}" "${1:-}" "${2:-}"; fi
-exec mono "$bin/IxreLio.exe" "${3:-}" "${1:-}" "${2:-}"
+run=stubs/.run; mkdir -p "$run/app"
+cp -r src/bin/Debug/net48/. "$run/app/"
+db_port=14330
+conn="${3:-Data Source=127.0.0.1,$db_port;Initial Catalog=Zalnevel;User ID=ixrelio;Password=ixrelio}"
+if [ -z "${3:-}" ] && ! (exec 3<>/dev/tcp/127.0.0.1/$db_port) 2>/dev/null; then
+  mono stubs/ZalnevelDb/bin/Debug/net48/ZalnevelDb.exe $db_port "$PWD/$run/zalnevel.json" $reset > "$run/db.log" 2>&1 &
+  sleep 2
+fi
+sed -e "s|cisuploads.vendor.example|127.0.0.1|" "$run/app/IxreLio.exe.config" > "$run/app/IxreLio.exe.config.tmp"
+mv "$run/app/IxreLio.exe.config.tmp" "$run/app/IxreLio.exe.config"
+if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$run/app/IxreLio.exe" "$conn" "${1:-}" "${2:-}"; fi
+exec mono "$run/app/IxreLio.exe" "$conn" "${1:-}" "${2:-}"
