@@ -147,6 +147,7 @@ Namespace ZalnevelDb
             w.Byte(&HAD)
             w.Word(ack.Length)
             w.Bytes(ack.ToArray())
+            w.EnvChange(7, New Byte() {9, 4, &HD0, 0, &H34}, New Byte() {})
             w.EnvChange(4, "4096", "4096")
             w.Done(&HFD, 0, 0, 0)
             Return w.ToArray()
