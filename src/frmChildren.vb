@@ -359,7 +359,6 @@ Friend NotInheritable Class frmChildren
         _isLoadingGrid = True
 
         Dim selectedCenter As ComboBoxItem = CType(cmbSchools.SelectedItem, ComboBoxItem)
-        _schoolId = selectedCenter.ID
 
         If _childList IsNot Nothing AndAlso
             _childList.Count > 0 AndAlso
@@ -372,6 +371,7 @@ Friend NotInheritable Class frmChildren
             SaveIxreLioChildIDLinks(_schoolId, _childList)
 
         End If
+        _schoolId = selectedCenter.ID
 
         _childList = StoredProcedures.GetChildrenForSchool(_schoolId)
 
@@ -527,6 +527,7 @@ Friend NotInheritable Class frmChildren
             ' A row holding the current cell cannot be hidden, so the current cell is cleared
             ' before any row is made invisible.
             GridView1.CurrentCell = Nothing
+            KeepPositionOnShownRow(Function(r) CType(r.Cells(16).Value, Boolean) = status)
             GridView1.SuspendLayout()
 
             ' Numeric cell indexes are positions in GridView1.Columns, not DisplayIndex, so the
@@ -537,7 +538,7 @@ Friend NotInheritable Class frmChildren
                 If CType(row.Cells(16).Value, Boolean) = status Then
                     row.Visible = True
                     statusCount += 1
-                Else
+                ElseIf row.Visible Then
                     row.Visible = False
                 End If
             Next
@@ -552,6 +553,28 @@ Friend NotInheritable Class frmChildren
 
     End Sub
 
+    ''' <summary>
+    ''' Under Mono the row at the currency manager's position cannot be hidden even with no current
+    ''' cell, and the position always names a row. So the first row that the filter keeps is shown and
+    ''' made the position; when no row is kept, the last row is hidden first and made the position, and
+    ''' rows already hidden are not hidden again.
+    ''' </summary>
+    Private Sub KeepPositionOnShownRow(isShown As Func(Of DataGridViewRow, Boolean))
+        If Type.GetType("Mono.Runtime") Is Nothing Then Return
+        Dim rows = GridView1.Rows.Cast(Of DataGridViewRow).ToList()
+        Dim manager = BindingContext(GridView1.DataSource)
+        Dim kept = rows.FirstOrDefault(isShown)
+        If kept Is Nothing Then
+            rows.ForEach(Sub(r) r.Visible = True)
+            If manager.Position = rows.Count - 1 Then manager.Position = 0
+            kept = rows.Last()
+            kept.Visible = False
+        Else
+            kept.Visible = True
+        End If
+        manager.Position = kept.Index
+    End Sub
+
     Private Sub ShowPending()
 
         Dim pendingRecordCount As Integer
@@ -563,6 +586,7 @@ Friend NotInheritable Class frmChildren
             End If
 
             GridView1.Enabled = False
+            KeepPositionOnShownRow(Function(r) CType(r.Cells(10).Value, Boolean) AndAlso CType(r.Cells(16).Value, Boolean) AndAlso Not CType(r.Cells(14).Value, Boolean))
 
             For Each row As DataGridViewRow In GridView1.Rows
 
@@ -576,7 +600,7 @@ Friend NotInheritable Class frmChildren
 
                     row.Visible = True
                     pendingRecordCount += 1
-                Else
+                ElseIf row.Visible Then
                     row.Visible = False
                 End If
 
