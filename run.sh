@@ -5,7 +5,7 @@
 #        ./run.sh --reset ...   starts the database stand-in again from its seed.
 set -euo pipefail
 cd "$(dirname "$0")"
-reset=""; if [ "${1:-}" = "--reset" ]; then reset=--reset; shift; fi
+reset=""; if [ "${1:-}" = "--reset" ]; then reset=--reset; shift; pkill -f ZalnevelDb.exe && sleep 1 || true; fi
 dotnet build IxreLio.slnx -v q -nologo >/dev/null
 export MONO_IOMAP=all
 run=stubs/.run; mkdir -p "$run/app"
@@ -16,7 +16,8 @@ if [ -z "${3:-}" ] && ! (exec 3<>/dev/tcp/127.0.0.1/$db_port) 2>/dev/null; then
   mono stubs/ZalnevelDb/bin/Debug/net48/ZalnevelDb.exe $db_port "$PWD/$run/zalnevel.json" $reset > "$run/db.log" 2>&1 &
   sleep 2
 fi
-sed -e "s|cisuploads.vendor.example|127.0.0.1|" "$run/app/IxreLio.exe.config" > "$run/app/IxreLio.exe.config.tmp"
-mv "$run/app/IxreLio.exe.config.tmp" "$run/app/IxreLio.exe.config"
+stubs/sftp/start.sh 2222
+# The config used for runs points the upload server at the stand-ins on this machine.
+sed -i -e "s|cisuploads.vendor.example|127.0.0.1|" -e '/name="FTPPort"/,/<\/setting>/ s|<value>.*</value>|<value>2222</value>|' "$run/app/IxreLio.exe.config"
 if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$run/app/IxreLio.exe" "$conn" "${1:-}" "${2:-}"; fi
 exec mono "$run/app/IxreLio.exe" "$conn" "${1:-}" "${2:-}"

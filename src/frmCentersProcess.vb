@@ -455,6 +455,9 @@ Friend NotInheritable Class frmCentersProcess
                 _tmr = New System.Windows.Forms.Timer
             End If
             _tmr.Interval = 1000
+            ' Gives this worker thread its message queue first; under Mono a timer started on a
+            ' thread without one never ticks.
+            Application.DoEvents()
             _tmr.Start()
             While (Not _timeElapsed)
                 Application.DoEvents()
