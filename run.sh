@@ -16,8 +16,11 @@ if [ -z "${3:-}" ] && ! (exec 3<>/dev/tcp/127.0.0.1/$db_port) 2>/dev/null; then
   mono stubs/ZalnevelDb/bin/Debug/net48/ZalnevelDb.exe $db_port "$PWD/$run/zalnevel.json" $reset > "$run/db.log" 2>&1 &
   sleep 2
 fi
+if ! (exec 3<>/dev/tcp/127.0.0.1/18080) 2>/dev/null; then
+  mono stubs/IxreLioWeb/bin/Debug/net48/IxreLioWeb.exe 18080 > "$run/web.log" 2>&1 &
+fi
 stubs/sftp/start.sh 2222
-# The config used for runs points the upload server at the stand-ins on this machine.
-sed -i -e "s|cisuploads.vendor.example|127.0.0.1|" -e '/name="FTPPort"/,/<\/setting>/ s|<value>.*</value>|<value>2222</value>|' "$run/app/IxreLio.exe.config"
+# The config used for runs points the upload server and the web service at the stand-ins on this machine.
+sed -i -e "s|cisuploads.vendor.example|127.0.0.1|" -e "s|https://api.vendor.example|http://127.0.0.1:18080|" -e '/name="FTPPort"/,/<\/setting>/ s|<value>.*</value>|<value>2222</value>|' "$run/app/IxreLio.exe.config"
 if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$run/app/IxreLio.exe" "$conn" "${1:-}" "${2:-}"; fi
 exec mono "$run/app/IxreLio.exe" "$conn" "${1:-}" "${2:-}"

@@ -39,11 +39,7 @@ Public Class TransmitTests
                 Application.DoEvents()
                 Host.Answer = DialogResult.Yes
                 f.btnProcess.PerformClick()
-                Dim deadline = Date.Now.AddSeconds(90)
-                While Not Host.Messages.Any(Function(m) m.StartsWith("Process Schools")) AndAlso Date.Now < deadline
-                    Application.DoEvents()
-                    Threading.Thread.Sleep(20)
-                End While
+                Host.WaitForMessage("Process Schools")
                 Assert.Contains("Centers with red icons", Host.Messages.Last())
             End Using
         End Using

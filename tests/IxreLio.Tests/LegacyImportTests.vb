@@ -1,0 +1,40 @@
+Imports System.IO
+
+Public Class LegacyImportTests
+
+    Private Shared Function OpenImport(schoolId As Integer) As frmDataConversion
+        Dim f As New frmDataConversion(New List(Of Integer) From {schoolId})
+        f.Show()
+        Application.DoEvents()
+        f.btnInstructionsContinue.PerformClick()
+        f.cmbSchools.SelectedIndex = 0
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub TestThenImportSavesLegacyIdsThatTheExportUses()
+        Using main = TransmitTests.PrepareSchools({102}, {1101, 1102, 1103, 1104})
+            Host.StartWebService()
+            Host.CxUser = "oak-cx"
+            Host.CxPassword = "oak-pass"
+            Using f = OpenImport(102)
+                f.btnTestImport.PerformClick()
+                Host.WaitForMessage("Import Existing IDs: Import Test file created")
+                Dim report = File.ReadAllText(CStr(f.btnNotepad.Tag))
+                Assert.Contains("Child Not Found:" & vbTab & "Kerr Sam, 2022-05-06", report)
+                Assert.Contains("Child Not Found:" & vbTab & "Jones Lily, 2021-03-15 <ExternalId less than 1>", report)
+                Assert.DoesNotContain("Hayes", report)
+                f.btnDoConversion.PerformClick()
+                Host.WaitForMessage("Import Existing IDs: All Done.")
+            End Using
+            Dim ids = StoredProcedures.GetLegacyChildIdValues(102)
+            Assert.Equal({1101, 1102}, ids.Keys.OrderBy(Function(k) k))
+            Assert.Equal({"7001", "8001M", "611"}, {ids(1101).LegacyChildId, ids(1101).LegacyGuardianId, ids(1101).ZalneVelGuardianId.ToString()})
+            Assert.Equal("8003F", ids(1102).LegacyGuardianId)
+            Assert.Contains(102, StoredProcedures.GetLegacyIDSavedValues())
+            Dim family = New IxreLioImportData().CreateData(102, "Oak Avenue", -1, "").CenterData(0).Families(0)
+            Assert.Equal({"F-70", "7001", "8001M"}, {family.FamilyIdentifier, family.Children(0).ChildIdentifier, family.Guardians(0).GuardianIdentifier})
+        End Using
+    End Sub
+
+End Class
