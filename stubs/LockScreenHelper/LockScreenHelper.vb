@@ -6,8 +6,8 @@ Imports System.Windows.Forms
 Namespace LockScreenHelper
 
     ''' <summary>
-    ''' Moves the application's open forms, other than the named one, aside while the screen is
-    ''' locked, and puts them back on unlock.
+    ''' Moves the application's open forms, other than the named one and the splash, aside while the
+    ''' screen is locked, and puts them back on unlock.
     ''' </summary>
     Public Class FormIterate
         Private ReadOnly _formName As String
@@ -21,7 +21,7 @@ Namespace LockScreenHelper
         Public Function RepositionOpenForms() As Size
             Dim area = Screen.PrimaryScreen.WorkingArea
             For Each f As Form In Application.OpenForms
-                If f.Name <> _formName AndAlso Not _positions.ContainsKey(f) Then
+                If f.Name <> _formName AndAlso Not TypeOf f Is LockSplash AndAlso Not _positions.ContainsKey(f) Then
                     _positions.Add(f, f.Location)
                     f.Location = New Point(area.Right + f.Width, area.Bottom + f.Height)
                 End If

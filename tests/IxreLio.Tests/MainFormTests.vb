@@ -16,4 +16,42 @@ Public Class MainFormTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub WebsitePictureOpensTheLoginPageOrSaysWhy()
+        Host.FreshDatabase()
+        Using main = Host.StartMain(1, 101)
+            Host.Raise(main, "PictureBox2_Click", main.PictureBox2, EventArgs.Empty)
+            ' Debian's Mono 6.8 never hands a URL to xdg-open, so the program's own message is what shows.
+            Assert.Equal({"Open Website: Unable to open website:" & vbCrLf & vbCrLf & "https://www.ixrelio.com/php/mmweb/login.php"}, Host.Messages)
+        End Using
+    End Sub
+
+    Private Shared Sub SendMessage(main As frmIxreLioMain, msg As Integer)
+        Host.Raise(main, "WndProc", Message.Create(main.Handle, msg, IntPtr.Zero, IntPtr.Zero))
+    End Sub
+
+    <Fact>
+    Public Sub ScreenLockShowsTheSplashAndUnlockPutsFormsBack()
+        Host.FreshDatabase()
+        Using main = Host.StartMain(1, 101), other As New Form With {.Name = "frmOther", .StartPosition = FormStartPosition.Manual, .Location = New Drawing.Point(100, 120)}
+            other.Show()
+            Application.DoEvents()
+            Dim seenWhileLocked = String.Empty
+            Dim unlock As New Timer With {.Interval = 300}
+            AddHandler unlock.Tick, Sub()
+                                        unlock.Stop()
+                                        Dim splashes = Function() Application.OpenForms.OfType(Of LockScreenHelper.LockSplash)().Count()
+                                        seenWhileLocked = $"{splashes()}/{other.Location <> New Drawing.Point(100, 120)}"
+                                        SendMessage(main, &H8250)
+                                        seenWhileLocked &= $"/{splashes()}"
+                                        SendMessage(main, &H8750)
+                                    End Sub
+            unlock.Start()
+            SendMessage(main, &H8250)
+            Assert.Equal("1/True/1", seenWhileLocked)
+            Assert.Empty(Application.OpenForms.OfType(Of LockScreenHelper.LockSplash)())
+            Assert.Equal(New Drawing.Point(100, 120), other.Location)
+        End Using
+    End Sub
+
 End Class
