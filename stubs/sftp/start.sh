@@ -23,5 +23,5 @@ UsePAM no
 AllowUsers ixrelio-sftp
 Subsystem sftp internal-sftp
 CONF
-if [ -f "$dir/sshd.pid" ] && kill -0 "$(cat "$dir/sshd.pid")" 2>/dev/null; then exit 0; fi
+if (exec 3<>/dev/tcp/127.0.0.1/$port) 2>/dev/null; then exit 0; fi
 /usr/sbin/sshd -f "$dir/sshd_config" -E "$dir/sshd.log"
