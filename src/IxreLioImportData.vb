@@ -241,7 +241,7 @@ Friend NotInheritable Class IxreLioImportData
 
 
         ElseIf child.Status = ChildInfoStatus.Pending OrElse child.Status = ChildInfoStatus.Unspecified Then
-            ' This applies only to pending or unknown children. If a special food-program date is
+            ' This applies only to pending or unspecified children. If a special food-program date is
             ' set and is later than the current enroll date, the current date moves up to it, as
             ' long as it is no more than 7 days ahead. Example: enroll date 30 days ago and
             ' program date 3 days ahead gives the program date. A program date 10 days ahead
