@@ -105,7 +105,7 @@ Namespace ZalnevelDb
                 child("TrackingItems").Values(Of Integer)().Contains(CInt(i("TrackingItemID"))))
         End Function
 
-        Private Shared Function Row(s As State, extraRecord As JObject) As Object()
+        Private Shared Function Row(extraRecord As JObject) As Object()
             Return Values(extraRecord, "ExtraDataID,ExtraID,RecordType,SchoolID,KeyValue,Data1,Data2")
         End Function
 
@@ -133,10 +133,10 @@ Namespace ZalnevelDb
                     Next
                     reply.Sets.Add(Result("RegionID:i,RegionCode:s,RegionName:s,SortOrder:i,SchoolID:i,SchoolCode:s,SchoolName:s,Address1:s,Address2:s,City:s,Region:s,PostalCode:s,AreaCode1:s,PhoneNumber1:s,AreaCode2:s,PhoneNumber2:s,AreaCodeFax:s,FaxNumber:s", rows))
                 Case "g_extrasdata_getinfobyextraid"
-                    reply.Sets.Add(Result(ExtrasColumns, s.T("ExtrasData").Where(Function(e) CInt(e("ExtraID")) = Int(p, "ExtraID")).Select(Function(e) Row(s, e))))
+                    reply.Sets.Add(Result(ExtrasColumns, s.T("ExtrasData").Where(Function(e) CInt(e("ExtraID")) = Int(p, "ExtraID")).Select(Function(e) Row(e))))
                 Case "g_extrasdata_getinfobyextraidschoolidtypeid"
                     reply.Sets.Add(Result(ExtrasColumns, s.T("ExtrasData").Where(Function(e) CInt(e("ExtraID")) = Int(p, "ExtraID") AndAlso
-                        CInt(e("SchoolID")) = Int(p, "SchoolID") AndAlso CInt(e("RecordType")) = Int(p, "RecordType")).Select(Function(e) Row(s, e))))
+                        CInt(e("SchoolID")) = Int(p, "SchoolID") AndAlso CInt(e("RecordType")) = Int(p, "RecordType")).Select(Function(e) Row(e))))
                 Case "g_extrasdata_insertrecord"
                     Dim id = CInt(s.Data("NextExtraDataID"))
                     s.Data("NextExtraDataID") = id + 1

@@ -69,7 +69,6 @@ Namespace ZalnevelDb
                         Dim message = ReadMessage(stream, type)
                         If message Is Nothing Then Exit While
                         Dim answer As Byte()
-                        Dim replyType As Byte = 4
                         Select Case type
                             Case &H12 : answer = PreLoginAnswer()
                             Case &H10 : answer = LoginAnswer()
@@ -77,7 +76,7 @@ Namespace ZalnevelDb
                             Case &H6 : answer = Done(&HFD, &H20, 0, 0)
                             Case Else : answer = ErrorAnswer("Unsupported request " & type, &HFD)
                         End Select
-                        WriteMessage(stream, replyType, answer)
+                        WriteMessage(stream, 4, answer)
                     End While
                 Catch ex As IOException
                 End Try
