@@ -10,7 +10,6 @@ Imports System.Reflection
 Friend Module Host
     Private _server As ZalnevelDb.TdsServer
     Private _watch As Timer
-    Friend Database As ZalnevelDb.Database
     Friend ReadOnly Messages As New List(Of String)
     Friend Answer As DialogResult = DialogResult.OK
     Friend CxUser As String = String.Empty
@@ -18,8 +17,8 @@ Friend Module Host
 
     Friend Sub FreshDatabase()
         _server?.Stop()
-        Database = New ZalnevelDb.Database(Path.GetTempFileName(), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.json"), True)
-        _server = New ZalnevelDb.TdsServer(0, Database)
+        Dim database As New ZalnevelDb.Database(Path.GetTempFileName(), Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.json"), True)
+        _server = New ZalnevelDb.TdsServer(0, database)
         _server.Start()
         DatabaseHelper.DatabaseConnection = $"Data Source=127.0.0.1,{_server.Port};Initial Catalog=Zalnevel;User ID=test;Password=test;Pooling=false"
         Messages.Clear()
