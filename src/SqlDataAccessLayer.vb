@@ -10,14 +10,18 @@ Public NotInheritable Class SqlDataAccessLayer : Implements ICloneable, IDisposa
 #Region "Member Variables"
     Public Shared ReadOnly TraceSource As New TraceSource("DataAccessLayer")
     ''' <summary>
-    ''' Shared across all instances. It numbers trace events so that a call's start, parameters,
-    ''' result and duration share one id.
+    ''' Shared across all instances, so that each call takes the next trace id.
     ''' </summary>
-    Private Shared _eventId As Integer = 0
+    Private Shared _lastEventId As Integer = 0
     ''' <summary>
-    ''' Shared, so TraceResult measures the duration from the most recent Prepare on any instance.
+    ''' The id of this instance's current call, so that its start, parameters, result and duration
+    ''' share one id.
     ''' </summary>
-    Private Shared _callDurationBegin As Date
+    Private _eventId As Integer = 0
+    ''' <summary>
+    ''' Set by this instance's Prepare, so TraceResult measures the duration of this call.
+    ''' </summary>
+    Private _callDurationBegin As Date
 
     Private _dbConnection As SqlConnection = Nothing
     Private _dbCommand As SqlCommand = Nothing
@@ -495,18 +499,19 @@ Public NotInheritable Class SqlDataAccessLayer : Implements ICloneable, IDisposa
             Throw New ArgumentOutOfRangeException()
         End If
 
+        Dim sdr As SqlDataReader = Nothing
         Try
             Prepare("ExecuteReader")
 
-            ' The reader needs the open connection, so it is not closed for other behaviors. Close
-            ' the reader, then call Close or Dispose on this object.
-            Dim sdr As SqlDataReader = _dbCommand.ExecuteReader(behavior)
+            ' The reader needs the open connection, so it is closed here only when no reader was
+            ' made. Close the reader, then call Close or Dispose on this object.
+            sdr = _dbCommand.ExecuteReader(behavior)
             TraceResult($"RecordsAffected = {sdr.RecordsAffected}")
             Return sdr
         Catch ex As SqlException
             Throw TranslateException(ex)
         Finally
-            If behavior = CommandBehavior.CloseConnection Then
+            If sdr Is Nothing Then
                 Close()
             End If
         End Try
@@ -697,11 +702,9 @@ Public NotInheritable Class SqlDataAccessLayer : Implements ICloneable, IDisposa
     End Function
 
     Private Sub Prepare(ByVal executeType As String)
-        _eventId += 1
-        ' Keeps trace ids in the range 0 to 65535.
-        If (_eventId > UInt16.MaxValue) Then
-            _eventId = 0
-        End If
+        ' Takes the next shared id at once, so two threads never share one. Keeps trace ids in
+        ' the range 0 to 65535.
+        _eventId = Threading.Interlocked.Increment(_lastEventId) And UInt16.MaxValue
 
         TraceSource.TraceEvent(TraceEventType.Information, _eventId, "{0}: {1}", executeType, Query)
         TraceParameters(True)

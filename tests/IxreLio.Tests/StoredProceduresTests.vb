@@ -19,4 +19,17 @@ Public Class StoredProceduresTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ReaderThatClosesItsConnectionCanStillBeRead()
+        Host.FreshDatabase()
+        Using da As New SqlDataAccessLayer
+            da.CreateConnection(DatabaseHelper.GetConnectionString())
+            da.Query = "Utility_GetTNGInstallmentID"
+            Using reader = da.ExecuteReader(CommandBehavior.CloseConnection)
+                Assert.True(reader.Read())
+                Assert.Equal("4821-7730-01", reader("value"))
+            End Using
+        End Using
+    End Sub
+
 End Class
