@@ -81,7 +81,7 @@ Friend NotInheritable Class StoredProcedures
                         region.SchoolID = DirectCast(dt.Rows(i)("SchoolID"), Integer)
                         region.SchoolCode = DirectCast(dt.Rows(i)("SchoolCode"), String)
                         region.SchoolName = DirectCast(dt.Rows(i)("SchoolName"), String)
-                        region.SchoolSortOrder = DirectCast(dt.Rows(i)("SortOrder"), Integer)
+                        region.SchoolSortOrder = DirectCast(dt.Rows(i)("SchoolSortOrder"), Integer)
 
                         region.Address1 = DirectCast(dt.Rows(i)("Address1"), String)
                         region.Address2 = DirectCast(dt.Rows(i)("Address2"), String)
@@ -774,6 +774,7 @@ Friend NotInheritable Class StoredProcedures
 
             legacyData.PK_LegacyChildId = legacyChildIdRecords(key).ExtrasDataId_Pk
             legacyData.LegacyChildId = legacyChildIdRecords(key).Data1
+            legacyData.LegacyChildFamilyId = legacyChildIdRecords(key).Data2
 
             ' Integer.Parse throws on a KeyValue that is not numeric. Keys such as "7" and "07"
             ' parse to the same integer, and the second Add then throws.

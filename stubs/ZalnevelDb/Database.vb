@@ -129,9 +129,9 @@ Namespace ZalnevelDb
                     Dim visible = If(user Is Nothing, New List(Of Integer), user("Schools").Values(Of Integer)().ToList())
                     For Each school In s.T("Schools").Where(Function(x) visible.Contains(CInt(x("SchoolID")))).OrderBy(Function(x) CInt(x("SortOrder")))
                         Dim region = s.T("Regions").First(Function(r) CInt(r("RegionID")) = CInt(school("RegionID")))
-                        rows.Add(Values(region, "RegionID,RegionCode,RegionName").Concat(Values(school, "SortOrder,SchoolID,SchoolCode,SchoolName,Address1,Address2,City,Region,PostalCode,AreaCode1,PhoneNumber1,AreaCode2,PhoneNumber2,AreaCodeFax,FaxNumber")).ToArray())
+                        rows.Add(Values(region, "RegionID,RegionCode,RegionName,SortOrder").Concat(Values(school, "SortOrder,SchoolID,SchoolCode,SchoolName,Address1,Address2,City,Region,PostalCode,AreaCode1,PhoneNumber1,AreaCode2,PhoneNumber2,AreaCodeFax,FaxNumber")).ToArray())
                     Next
-                    reply.Sets.Add(Result("RegionID:i,RegionCode:s,RegionName:s,SortOrder:i,SchoolID:i,SchoolCode:s,SchoolName:s,Address1:s,Address2:s,City:s,Region:s,PostalCode:s,AreaCode1:s,PhoneNumber1:s,AreaCode2:s,PhoneNumber2:s,AreaCodeFax:s,FaxNumber:s", rows))
+                    reply.Sets.Add(Result("RegionID:i,RegionCode:s,RegionName:s,SortOrder:i,SchoolSortOrder:i,SchoolID:i,SchoolCode:s,SchoolName:s,Address1:s,Address2:s,City:s,Region:s,PostalCode:s,AreaCode1:s,PhoneNumber1:s,AreaCode2:s,PhoneNumber2:s,AreaCodeFax:s,FaxNumber:s", rows))
                 Case "g_extrasdata_getinfobyextraid"
                     reply.Sets.Add(Result(ExtrasColumns, s.T("ExtrasData").Where(Function(e) CInt(e("ExtraID")) = Int(p, "ExtraID")).Select(Function(e) Row(e))))
                 Case "g_extrasdata_getinfobyextraidschoolidtypeid"

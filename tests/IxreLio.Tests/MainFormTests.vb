@@ -10,6 +10,7 @@ Public Class MainFormTests
             Assert.Equal("rpatel", IxreLioShared.ZalnevelUserInfoInstance.UserName)
             Assert.True(IxreLioShared.ZalnevelUserInfoInstance.IsIxreLioAdmin)
             Assert.Equal({"Maple Street", "Oak Avenue", "Pine Hill"}, IxreLioShared.RegionSchoolList.Select(Function(s) s.SchoolName))
+            Assert.Equal({"1/1", "1/2", "2/3"}, IxreLioShared.RegionSchoolList.Select(Function(s) $"{s.RegionSortOrder}/{s.SchoolSortOrder}"))
             Assert.Equal("12345", IxreLioShared.CompanyCredentials.Identifier)
             Assert.Equal("pw", IxreLioShared.CompanyCredentials.Credential)
             Assert.StartsWith("program version: ", main.lblVersion.Text)
