@@ -702,6 +702,7 @@ Public Class frmDataConversion
 
             Else
                 If tick = 0 Then
+                    StopProgressBar()
                     Dim m As String = "There were no children found in the IxreLio data for this Zalnevel school.  Please verify that the CX username and password that you used are really for this Zalnevel School."
                     MessageBox.Show(Me, m, "Import Existing IDs", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 ElseIf (tick * 100) \ _mmChildData.Count < 10 Then
@@ -958,7 +959,7 @@ Public Class frmDataConversion
 
     Public Sub ClearGrid()
         If GridView1.Rows.Count > 0 Then
-            GridView1.Rows.Clear()
+            GridView1.DataSource = Nothing
         End If
         If _conversionMap IsNot Nothing Then
             _conversionMap.Clear()
@@ -969,7 +970,7 @@ Public Class frmDataConversion
 
     Private Sub ShowHelp()
         ' param: fn - Specify the name and location of the PDF file to open
-        Dim fn As String = MyDataPath & cmbSchools.Text & "IxreLio-Reconcile-Family-Info.pdf"
+        Dim fn As String = MyDataPath & "IxreLio-Reconcile-Family-Info.pdf"
         Try
             Process.Start(fn)
         Catch ex As Exception

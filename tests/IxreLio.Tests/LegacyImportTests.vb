@@ -30,11 +30,28 @@ Public Class LegacyImportTests
             End Using
             Dim ids = StoredProcedures.GetLegacyChildIdValues(102)
             Assert.Equal({1101, 1102, 1104}, ids.Keys.OrderBy(Function(k) k))
-            Assert.Equal({"7001", "8001M", "611"}, {ids(1101).LegacyChildId, ids(1101).LegacyGuardianId, ids(1101).ZalneVelGuardianId.ToString()})
+            Assert.Equal({"7001", "F-70", "8001M", "611"}, {ids(1101).LegacyChildId, ids(1101).LegacyChildFamilyId, ids(1101).LegacyGuardianId, ids(1101).ZalneVelGuardianId.ToString()})
             Assert.Equal({"8003F", "8006"}, {ids(1102).LegacyGuardianId, ids(1104).LegacyGuardianId})
             Assert.Contains(102, StoredProcedures.GetLegacyIDSavedValues())
             Dim family = New IxreLioImportData().CreateData(102, "Oak Avenue", -1, "").CenterData(0).Families(0)
             Assert.Equal({"F-70", "7001", "8001M"}, {family.FamilyIdentifier, family.Children(0).ChildIdentifier, family.Guardians(0).GuardianIdentifier})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ImportWithNoMatchGivesTheButtonsBackAndHelpNamesTheGuide()
+        Using main = TransmitTests.PrepareSchools({101}, {1001})
+            Host.StartWebService()
+            Host.CxUser = "oak-cx"
+            Host.CxPassword = "oak-pass"
+            Using f = OpenImport(101)
+                f.btnDoConversion.PerformClick()
+                Host.WaitForMessage("Import Existing IDs: There were no children found")
+                Assert.True(f.btnExit.Enabled)
+                f.btnHelp.PerformClick()
+                Assert.StartsWith("Show Help File: Unable to open file:" & vbNewLine & IxreLioShared.MyDataPath & "IxreLio-Reconcile-Family-Info.pdf" & vbNewLine, Host.Messages.Last())
+            End Using
+            Assert.Empty(StoredProcedures.GetLegacyChildIdValues(101))
         End Using
     End Sub
 
