@@ -144,21 +144,23 @@ Friend NotInheritable Class ExtraTracking
 
             Dim userName As String = ""
 
-            Dim sqlConn As New SqlConnection(dbConnectionString)
-            sqlConn.Open()
+            Using sqlConn As New SqlConnection(dbConnectionString)
+                sqlConn.Open()
 
-            Dim sqlCmd As New SqlCommand()
-            sqlCmd.CommandType = Data.CommandType.Text
-            sqlCmd.CommandText = "SELECT UserName FROM G_ZalnevelUser WHERE ZalneVelUserId = @ZalneVelUserId"
-            sqlCmd.Parameters.AddWithValue("@ZalneVelUserId", userId)
-            sqlCmd.Connection = sqlConn
+                Using sqlCmd As New SqlCommand()
+                    sqlCmd.CommandType = Data.CommandType.Text
+                    sqlCmd.CommandText = "SELECT UserName FROM G_ZalnevelUser WHERE ZalneVelUserId = @ZalneVelUserId"
+                    sqlCmd.Parameters.AddWithValue("@ZalneVelUserId", userId)
+                    sqlCmd.Connection = sqlConn
 
-            Dim result As Object = sqlCmd.ExecuteScalar()
-            If result IsNot Nothing Then
-                userName = result.ToString()
-            End If
+                    Dim result As Object = sqlCmd.ExecuteScalar()
+                    If result IsNot Nothing Then
+                        userName = result.ToString()
+                    End If
 
-            Return userName
+                    Return userName
+                End Using
+            End Using
 
         Catch
             Throw
@@ -173,21 +175,23 @@ Friend NotInheritable Class ExtraTracking
             Dim version As String = ""
 
 
-            Dim sqlConn As New SqlConnection(dbConnectionString)
-            sqlConn.Open()
+            Using sqlConn As New SqlConnection(dbConnectionString)
+                sqlConn.Open()
 
-            Dim sqlCmd As New SqlCommand()
-            sqlCmd.CommandType = Data.CommandType.Text
-            sqlCmd.CommandText = "SELECT MinVersionRequired FROM [BAM].[dbo].ExtraStatus WHERE ExtraID = @ExtraID"
-            sqlCmd.Parameters.AddWithValue("@ExtraID", extraID)
-            sqlCmd.Connection = sqlConn
+                Using sqlCmd As New SqlCommand()
+                    sqlCmd.CommandType = Data.CommandType.Text
+                    sqlCmd.CommandText = "SELECT MinVersionRequired FROM [BAM].[dbo].ExtraStatus WHERE ExtraID = @ExtraID"
+                    sqlCmd.Parameters.AddWithValue("@ExtraID", extraID)
+                    sqlCmd.Connection = sqlConn
 
-            Dim result As Object = sqlCmd.ExecuteScalar()
-            If result IsNot Nothing Then
-                version = result.ToString()
-            End If
+                    Dim result As Object = sqlCmd.ExecuteScalar()
+                    If result IsNot Nothing Then
+                        version = result.ToString()
+                    End If
 
-            Return version
+                    Return version
+                End Using
+            End Using
 
         Catch
             Throw
@@ -198,20 +202,22 @@ Friend NotInheritable Class ExtraTracking
     Public Shared Function GetBAMId(ByVal schoolID As Integer, ByVal dbConnectionString As String) As Integer         'Parameter schoolID is needed for compatibility w/ extra table in pilot stage
         Dim bamId As Integer
 
-        Dim sqlConn As New SqlConnection(dbConnectionString)
-        sqlConn.Open()
+        Using sqlConn As New SqlConnection(dbConnectionString)
+            sqlConn.Open()
 
-        Dim sqlCmd As New SqlCommand()
-        sqlCmd.CommandType = Data.CommandType.Text
-        sqlCmd.CommandText = "SELECT value FROM fn_listextendedproperty('IKN', default, default, default, default, default, default )"
-        sqlCmd.Connection = sqlConn
+            Using sqlCmd As New SqlCommand()
+                sqlCmd.CommandType = Data.CommandType.Text
+                sqlCmd.CommandText = "SELECT value FROM fn_listextendedproperty('IKN', default, default, default, default, default, default )"
+                sqlCmd.Connection = sqlConn
 
-        Dim result As Object = sqlCmd.ExecuteScalar()
-        If result IsNot Nothing Then
-            bamId = CInt(Replace(DirectCast(result, String), "-", "").Substring(0, 8))
-        End If
+                Dim result As Object = sqlCmd.ExecuteScalar()
+                If result IsNot Nothing Then
+                    bamId = CInt(Replace(DirectCast(result, String), "-", "").Substring(0, 8))
+                End If
 
-        Return bamId
+                Return bamId
+            End Using
+        End Using
 
     End Function
 
