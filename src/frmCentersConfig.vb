@@ -282,7 +282,7 @@ Friend NotInheritable Class frmCentersConfig
         ' e.X is relative to the clicked cell. In the 70-pixel selection column the centred
         ' 15-pixel checkbox begins at x 27. Clicks on the box are left to CellContentClick, so a
         ' row is not toggled twice.
-        If e.X > 27 And e.X < 41 Then  'Just catching when click is on checkbox directly and not right side of grid
+        If e.ColumnIndex = colSelected.Index And e.X > 27 And e.X < 41 Then  'Just catching when click is on checkbox directly and not right side of grid
             Exit Sub
         End If
 

@@ -174,6 +174,7 @@ Friend NotInheritable Class frmCentersProcess
         ' The FormClosing handler reads this flag to stop the form closing while schools are
         ' still being processed.
         _isProcessing = True
+        _processingErrors = False
         For Each rs In _regionSchoolProcessingList
             Dim args(1) As Object
             args(0) = rs
@@ -216,6 +217,9 @@ Friend NotInheritable Class frmCentersProcess
         Dim someErrors As Boolean
 
         Try
+            '-- Remove any previous ERR file for this school for starters.
+            DelPrevErrFile(schoolId, schoolName)
+
             Dim programCatId = StoredProcedures.GetIxreLioProgramTrackingCatId(schoolId)
             ' A value of -1 means the school has no IxreLio program category. The list
             ' then holds one empty entry, so the loop below makes one pass with no program
@@ -236,9 +240,6 @@ Friend NotInheritable Class frmCentersProcess
             Else
                 programList.Add("")
             End If
-
-            '-- Remove any previous ERR file for this school for starters.
-            DelPrevErrFile(schoolId, schoolName)
 
             For Each trackItem In programList
 
@@ -389,8 +390,7 @@ Friend NotInheritable Class frmCentersProcess
             btnCancel.Text = "Exit"
             btnCancel.Image = My.Resources.ExitForm_24
             btnCancel.Enabled = True
-            ' _processingErrors is only ever set to True in the shown code, so after one
-            ' failed run this branch is taken on every later run on the same form instance.
+            ' _processingErrors is cleared when each run starts, so this reports this run only.
             If _processingErrors Then
                 Dim msg = "Unexpected errors occurred." & vbCrLf & vbCrLf &
                           "Centers with red icons may not have processed at all or may have only partially processed!"
@@ -466,7 +466,8 @@ Friend NotInheritable Class frmCentersProcess
             Throw
         Finally
             HideFtpProgBar()
-            _ftpTransfer.CloseConnection()
+            _ftpTransfer?.CloseConnection()
+            _ftpTransfer = Nothing
         End Try
     End Sub
     ''' <summary>
@@ -601,11 +602,11 @@ Friend NotInheritable Class frmCentersProcess
             End If
         End If
 
-        ' e.X is measured from the cell's left edge. Clicks from 28 to 40 pixels in any column
+        ' e.X is measured from the cell's left edge. Clicks from 28 to 40 pixels in colSelected
         ' do not toggle here. That band is the middle of the 70-pixel colSelected column,
         ' where the centred check box is, and clicks on the box itself are left to
         ' CellContentClick.
-        If (e.X <= 27) OrElse (e.X >= 41) Then
+        If (e.X <= 27) OrElse (e.X >= 41) OrElse e.ColumnIndex <> colSelected.Index Then
             If e.RowIndex > -1 Then
                 GridView1.EndEdit()
                 Dim rs As DataObjects.RegionSchool = CType(GridView1.Rows(e.RowIndex).DataBoundItem, DataObjects.RegionSchool)
@@ -777,6 +778,9 @@ Friend NotInheritable Class frmCentersProcess
             ' The work is queued on the thread pool so the form keeps painting. Status updates
             ' come back through Invoke.
             ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf ProcessAllSchoolsAsync))
+        Else
+            btnProcess.Enabled = True
+            btnCancel.Enabled = True
         End If
     End Sub
 
