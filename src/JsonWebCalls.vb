@@ -16,9 +16,9 @@ Public Class JsonWebCalls
         Using wc As WebClient = New System.Net.WebClient()
             Dim json As String = wc.DownloadString(url)
             Dim cleanjson As String = Me.GetJsonFromRawResponse(json)
-            ' Every ':null' becomes ':-1' so null numbers load into the non-nullable Integer
-            ' properties instead of failing deserialization.
-            authResultjson = JsonConvert.DeserializeObject(Of JsonAuthResult)(cleanjson.Replace(":null", ":-1"))
+            ' Null fields are skipped, so they keep the values JsonAuthResult starts with instead of
+            ' failing deserialization.
+            authResultjson = JsonConvert.DeserializeObject(Of JsonAuthResult)(cleanjson, New JsonSerializerSettings With {.NullValueHandling = NullValueHandling.Ignore})
         End Using
         Return authResultjson
     End Function
