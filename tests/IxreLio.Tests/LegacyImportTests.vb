@@ -2,7 +2,11 @@ Imports System.IO
 
 Public Class LegacyImportTests
 
+    ''' <summary>Opens the import dialog on this school, with the web service up and the oak-cx account to enter.</summary>
     Private Shared Function OpenImport(schoolId As Integer) As frmDataConversion
+        Host.StartWebService()
+        Host.CxUser = "oak-cx"
+        Host.CxPassword = "oak-pass"
         Dim f As New frmDataConversion(New List(Of Integer) From {schoolId})
         f.Show()
         Application.DoEvents()
@@ -14,9 +18,6 @@ Public Class LegacyImportTests
     <Fact>
     Public Sub TestThenImportSavesLegacyIdsThatTheExportUses()
         Using main = TransmitTests.PrepareSchools({102}, {1101, 1102, 1103, 1104})
-            Host.StartWebService()
-            Host.CxUser = "oak-cx"
-            Host.CxPassword = "oak-pass"
             Using f = OpenImport(102)
                 f.btnTestImport.PerformClick()
                 Host.WaitForMessage("Import Existing IDs: Import Test file created")
@@ -41,9 +42,6 @@ Public Class LegacyImportTests
     <Fact>
     Public Sub ImportWithNoMatchGivesTheButtonsBackAndHelpNamesTheGuide()
         Using main = TransmitTests.PrepareSchools({101}, {1001})
-            Host.StartWebService()
-            Host.CxUser = "oak-cx"
-            Host.CxPassword = "oak-pass"
             Using f = OpenImport(101)
                 f.btnDoConversion.PerformClick()
                 Host.WaitForMessage("Import Existing IDs: There were no children found")
