@@ -586,7 +586,7 @@ Friend NotInheritable Class DataObjects
     End Class
 
 
-    Friend NotInheritable Class ExtrasDataRedord
+    Friend NotInheritable Class ExtrasDataRecord
         Public ExtrasDataId_Pk As Integer
         Public ExtraID As Integer
         Public RecordType As Byte

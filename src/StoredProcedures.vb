@@ -111,7 +111,7 @@ Friend NotInheritable Class StoredProcedures
         End Using
 
         'Get the IsSelected records
-        Dim ixreLioSchoolIsSelected As Dictionary(Of String, DataObjects.ExtrasDataRedord) = StoredProcedures.GetExtrasDataRecords(IxreLioShared.RecType.RECTYPE_SCHOOL_IS_SELECTED)
+        Dim ixreLioSchoolIsSelected As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(IxreLioShared.RecType.RECTYPE_SCHOOL_IS_SELECTED)
 
         ' Selection rows are keyed by KeyValue, which SaveSchoolIsSelectedValues writes as the
         ' SchoolID. Schools with no row keep their default Selected value and PK.
@@ -134,7 +134,7 @@ Friend NotInheritable Class StoredProcedures
 
         Dim cred As New DataObjects.Credential
 
-        Dim data As Dictionary(Of String, DataObjects.ExtrasDataRedord) = StoredProcedures.GetExtrasDataRecords(recordType)
+        Dim data As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(recordType)
 
         ' Zero rows or more than one row of this type return a Credential with no values loaded
         ' from the database.
@@ -142,7 +142,7 @@ Friend NotInheritable Class StoredProcedures
 
             ' SaveCredentials writes KeyValue -1, so the single row is looked up under "-1". A
             ' lone row with any other key throws KeyNotFoundException.
-            Dim newData As DataObjects.ExtrasDataRedord = data("-1")
+            Dim newData As DataObjects.ExtrasDataRecord = data("-1")
 
             cred.PK = newData.ExtrasDataId_Pk
             cred.Identifier = newData.Data1
@@ -298,7 +298,7 @@ Friend NotInheritable Class StoredProcedures
     ''' Only the upper-cased first letter of each non-blank description is kept. " after " gives
     ''' "A", and duplicates are not removed.
     ''' </summary>
-    Friend Shared Function GetDefinedSchoolSuffixs(trackingCategoryId As Integer) As List(Of String)
+    Friend Shared Function GetDefinedSchoolSuffixes(trackingCategoryId As Integer) As List(Of String)
 
         Dim suffixList As New List(Of String)
 
@@ -326,7 +326,7 @@ Friend NotInheritable Class StoredProcedures
         ' defaults.
         IxreLioShared.SpecialFoodProgramEnrollDate = New DataObjects.SpecialFPEnrollDate
 
-        Dim data As Dictionary(Of String, DataObjects.ExtrasDataRedord) = StoredProcedures.GetExtrasDataRecords(-1, 9)
+        Dim data As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(-1, 9)
 
         Dim key As String = "-1"
         Dim enrollDate As Date
@@ -384,9 +384,9 @@ Friend NotInheritable Class StoredProcedures
     ''' All ExtraID 2 rows are fetched, and the record type is filtered here rather than in the
     ''' procedure.
     ''' </summary>
-    Friend Shared Function GetExtrasDataRecords(recordTypeFilter As IxreLioShared.RecType) As Dictionary(Of String, DataObjects.ExtrasDataRedord)
+    Friend Shared Function GetExtrasDataRecords(recordTypeFilter As IxreLioShared.RecType) As Dictionary(Of String, DataObjects.ExtrasDataRecord)
 
-        Dim recList As New Dictionary(Of String, DataObjects.ExtrasDataRedord)
+        Dim recList As New Dictionary(Of String, DataObjects.ExtrasDataRecord)
 
         Using da As New SqlDataAccessLayer
 
@@ -402,7 +402,7 @@ Friend NotInheritable Class StoredProcedures
 
                         If CInt(dt.Rows(i)("RecordType").ToString) = recordTypeFilter Then
 
-                            Dim newRecord As New DataObjects.ExtrasDataRedord
+                            Dim newRecord As New DataObjects.ExtrasDataRecord
 
                             ' DBNull becomes "" through ToString, so a null in a numeric column
                             ' makes CInt or CByte throw. CByte also overflows for values above
@@ -438,9 +438,9 @@ Friend NotInheritable Class StoredProcedures
     ''' This overload filters by school and record type in the procedure. The same KeyValue
     ''' uniqueness rule applies.
     ''' </summary>
-    Friend Shared Function GetExtrasDataRecords(schoolId As Integer, recordType As Integer) As Dictionary(Of String, DataObjects.ExtrasDataRedord)
+    Friend Shared Function GetExtrasDataRecords(schoolId As Integer, recordType As Integer) As Dictionary(Of String, DataObjects.ExtrasDataRecord)
 
-        Dim recList As New Dictionary(Of String, DataObjects.ExtrasDataRedord)
+        Dim recList As New Dictionary(Of String, DataObjects.ExtrasDataRecord)
 
         Using dataAccessLayer As New SqlDataAccessLayer
 
@@ -457,7 +457,7 @@ Friend NotInheritable Class StoredProcedures
 
                     For i = 0 To dt.Rows.Count - 1
 
-                        Dim newRecord As New DataObjects.ExtrasDataRedord
+                        Dim newRecord As New DataObjects.ExtrasDataRecord
 
                         newRecord.ExtrasDataId_Pk = CInt(dt.Rows(i)("ExtraDataID").ToString)
                         newRecord.ExtraID = CByte(dt.Rows(i)("ExtraID").ToString)
@@ -763,8 +763,8 @@ Friend NotInheritable Class StoredProcedures
 
         Dim RetValue As New Dictionary(Of Integer, DataObjects.LegacyIDs)
 
-        Dim legacyChildIdRecords As Dictionary(Of String, DataObjects.ExtrasDataRedord) = StoredProcedures.GetExtrasDataRecords(schoolId, 5)
-        Dim legacyGuardianIdRecords As Dictionary(Of String, DataObjects.ExtrasDataRedord) = StoredProcedures.GetExtrasDataRecords(schoolId, 6)
+        Dim legacyChildIdRecords As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(schoolId, 5)
+        Dim legacyGuardianIdRecords As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(schoolId, 6)
 
         Dim legacyData As DataObjects.LegacyIDs
 
@@ -854,7 +854,7 @@ Friend NotInheritable Class StoredProcedures
         ' 13 is only the starting capacity, and the list grows past it.
         Dim RetValue As New List(Of Integer)(13)
 
-        Dim schools As Dictionary(Of String, DataObjects.ExtrasDataRedord) = StoredProcedures.GetExtrasDataRecords(IxreLioShared.RecType.RECTYPE_LEGACY_ID_DATA_SAVED)
+        Dim schools As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(IxreLioShared.RecType.RECTYPE_LEGACY_ID_DATA_SAVED)
 
         For Each school In schools.Keys
 

@@ -115,7 +115,7 @@ Friend NotInheritable Class frmCentersConfig
                 Dim IxreLioTrackingProgID As Integer = StoredProcedures.GetIxreLioProgramTrackingCatId(school.SchoolID)
                 ' -1 means there is no tracking program, so the bare ID is shown.
                 If IxreLioTrackingProgID <> -1 Then  
-                    Dim suffixList As List(Of String) = StoredProcedures.GetDefinedSchoolSuffixs(IxreLioTrackingProgID)
+                    Dim suffixList As List(Of String) = StoredProcedures.GetDefinedSchoolSuffixes(IxreLioTrackingProgID)
 
                     For Each suffix As String In suffixList
                         suffixString &= "-" & suffix

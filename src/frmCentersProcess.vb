@@ -225,7 +225,7 @@ Friend NotInheritable Class frmCentersProcess
             ' then holds one empty entry, so the loop below makes one pass with no program
             ' suffix.
             If programCatId <> -1 Then
-                Dim items = StoredProcedures.GetDefinedSchoolSuffixs(programCatId)
+                Dim items = StoredProcedures.GetDefinedSchoolSuffixes(programCatId)
                 For Each item In items
                     ' The "-" prefix is the suffix form passed to CreateData; the display name
                     ' below strips it again.

@@ -669,7 +669,7 @@ Friend NotInheritable Class frmChildren
             Case 17
 
                 _directionEnrollDate = Not _directionEnrollDate
-                _childList.Sort(New SortChildernByEnrollDate(_directionEnrollDate))
+                _childList.Sort(New SortChildrenByEnrollDate(_directionEnrollDate))
                 ApplyExistingFilter()
         End Select
 

@@ -1,6 +1,6 @@
 Public Class frmDataConversion
 
-    Private _filteredSchooliDs As List(Of Integer)
+    Private _filteredSchoolIds As List(Of Integer)
 
     Private _schoolId As Integer = -1     ' value is per Zalnevel saved school
     Private _listOfDoneSchools As New List(Of Integer)
@@ -48,9 +48,9 @@ Public Class frmDataConversion
     Private Const FMT_CHILD_FOUND = "1" & vbTab & "Child Found:" & vbTab & vbTab & "{0}, {1}" & vbNewLine
     Private Const FMT_GUARDIAN_NOT_FOUND = "0" & vbTab & "Guardian Not Found:" & vbTab & "{0}" & " for Zalnevel Relationship: " & "{1}" & vbNewLine & vbNewLine
 
-    Public Sub New(filteredSchooliDs As List(Of Integer))
+    Public Sub New(filteredSchoolIds As List(Of Integer))
         InitializeComponent()
-        _filteredSchooliDs = filteredSchooliDs
+        _filteredSchoolIds = filteredSchoolIds
     End Sub
 
     Private Sub frmDataConversion_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -104,12 +104,12 @@ Public Class frmDataConversion
 
         lblTopInfo.Text = "Retrieve form IxreLio servers the legacy IDs for Children and Guardians"
         ' The form cannot work without school IDs, so it closes at once, before the user can act.
-        If _filteredSchooliDs Is Nothing OrElse _filteredSchooliDs.Count = 0 Then
+        If _filteredSchoolIds Is Nothing OrElse _filteredSchoolIds.Count = 0 Then
             MessageBox.Show(Me, "Oops - you didn't give me any SchoolIDs", "Configuration Required", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Close()
             Exit Sub
         Else
-            If Not LoadSchools(_filteredSchooliDs) Then
+            If Not LoadSchools(_filteredSchoolIds) Then
 
                 MessageBox.Show(Me, "There are no Schools exposed to the current user or there are no Schools configured in Zalnevel.", "Configuration Required", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 Close()
@@ -288,7 +288,7 @@ Public Class frmDataConversion
         _mmChildData = New Dictionary(Of Integer, jsonChildData)(99)
         _conversionMap = New List(Of ConversionMap)
 
-        Threading.ThreadPool.QueueUserWorkItem(AddressOf PerformConversionAsyc)
+        Threading.ThreadPool.QueueUserWorkItem(AddressOf PerformConversionAsync)
 
     End Sub
 
@@ -297,7 +297,7 @@ Public Class frmDataConversion
     ''' UI only through Invoke, either to ShowWebServiceError or via PerformConversionComplete,
     ''' which marshals itself.
     ''' </summary>
-    Private Sub PerformConversionAsyc(state As Object)
+    Private Sub PerformConversionAsync(state As Object)
         ' get MM data and build the conversion map and list of zalnevel people
         Dim tick As Integer = 0
         Try
@@ -883,7 +883,7 @@ Public Class frmDataConversion
         If _schoolAuthToken = String.Empty Then
             Dim authRes As JsonAuthResult = mm.GetToken(_mmSchoolUserName, _mmSchoolPassword)
             ' On failure the credentials are cleared and the exception ends the run in the catch
-            ' of PerformConversionAsyc.
+            ' of PerformConversionAsync.
             If Not authRes.IsAuthenticated Then
                 _schoolAuthToken = String.Empty
                 _mmSchoolUserName = String.Empty
@@ -911,9 +911,9 @@ Public Class frmDataConversion
         Return s.Trim()
     End Function
 
-    Private Function LoadSchools(filteredSchooliDs As List(Of Integer)) As Boolean
+    Private Function LoadSchools(filteredSchoolIds As List(Of Integer)) As Boolean
         For Each rs As DataObjects.RegionSchool In RegionSchoolList
-            If filteredSchooliDs.Contains(rs.SchoolID) Then
+            If filteredSchoolIds.Contains(rs.SchoolID) Then
                 cmbSchools.Items.Add(New DataObjects.ComboBoxItem(rs.RegionName & ", " & rs.SchoolName, rs.SchoolID, ""))
             End If
         Next

@@ -1,5 +1,5 @@
 Imports System.Collections.Generic
-Friend Class SortChildernByEnrollDate
+Friend Class SortChildrenByEnrollDate
     Implements IComparer(Of DataObjects.ZalnevelChild)
 
     Private _direction As Boolean
