@@ -229,7 +229,7 @@ Friend NotInheritable Class IxreLioImportData
         Dim enrollDateOrig = DirectCast(dr("EnrollDateFirst"), Date)
         Dim enrollDateCurrent = DirectCast(dr("EnrollDateCurrent"), Date)
         Dim today = Date.Today
-        Dim statePredicaDateDriven = today.AddDays(7)
+        Dim oneWeekFromToday = today.AddDays(7)
 
         ' Only Withdrawn, Active and Pending are assigned above. Active children pass through
         ' neither branch, so no enrollment dates are set for them.
@@ -248,7 +248,7 @@ Friend NotInheritable Class IxreLioImportData
             ' leaves the enroll date unchanged.
             If IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate > New Date(1900, 1, 1) _
                         AndAlso enrollDateCurrent < IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate _
-                        AndAlso IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate <= statePredicaDateDriven _
+                        AndAlso IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate <= oneWeekFromToday _
                         Then
                 enrollDateCurrent = IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate
             End If
@@ -653,37 +653,37 @@ Friend NotInheritable Class IxreLioImportData
     Private Function GetPhoneNumber(areaCode As String, phoneNumber As String) As String
 
         Dim phone As String = String.Empty
-        Dim phoneZipCode As String = String.Empty
-        Dim phoneNumbers1 As String = String.Empty
+        Dim areaCodeDigits As String = String.Empty
+        Dim numberDigits As String = String.Empty
 
         For Each c As Char In areaCode.ToCharArray()
             If Char.IsDigit(c) Then
-                phoneZipCode += c
+                areaCodeDigits += c
             End If
         Next
 
         For Each c As Char In phoneNumber.ToCharArray()
             If Char.IsDigit(c) Then
-                phoneNumbers1 += c
+                numberDigits += c
             End If
         Next
 
         ' Hard validation routine
-        If phoneZipCode.Length <> 3 Then
-            phoneZipCode = String.Empty
+        If areaCodeDigits.Length <> 3 Then
+            areaCodeDigits = String.Empty
         End If
-        If phoneNumbers1.Length < 7 Then
-            phoneNumbers1 = String.Empty
+        If numberDigits.Length < 7 Then
+            numberDigits = String.Empty
         End If
 
-        If phoneNumbers1 <> String.Empty Then
-            phone = phoneNumbers1.Substring(0, 3) & "-" & phoneNumbers1.Substring(3, 4)
+        If numberDigits <> String.Empty Then
+            phone = numberDigits.Substring(0, 3) & "-" & numberDigits.Substring(3, 4)
         End If
 
         ' With a valid area code but no valid number, this yields "614-". The regex then rejects
         ' it and an empty string is returned.
-        If phoneZipCode <> String.Empty Then
-            phone = phoneZipCode & "-" & phone
+        If areaCodeDigits <> String.Empty Then
+            phone = areaCodeDigits & "-" & phone
         End If
 
 

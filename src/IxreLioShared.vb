@@ -65,13 +65,13 @@ Records with data errors are not added to the file."
     Friend Shared Function CreateCenterErrorsFileName(schoolId As Integer, centerName As String) As String
         Dim dnow As DateTime = DateTime.Now
         Dim fileName As String = $"ERR-{centerName}{schoolId}.txt"
-        Dim hypenAlphabet As Char = "-"c
-        Dim periodAlphabet As Char = "."c
+        Dim hyphen As Char = "-"c
+        Dim period As Char = "."c
         Dim newFileName As String = String.Empty
         ' Keeps only letters, digits, hyphens and periods. Spaces, apostrophes and path characters
         ' are dropped, so centerName "Kids' Place" with id 12 gives "ERR-KidsPlace12.txt".
         For Each cha In fileName.ToCharArray()
-            If Char.IsLetter(cha) OrElse Char.IsNumber(cha) OrElse cha = hypenAlphabet OrElse cha = periodAlphabet Then
+            If Char.IsLetter(cha) OrElse Char.IsNumber(cha) OrElse cha = hyphen OrElse cha = period Then
                 newFileName += cha
             End If
         Next

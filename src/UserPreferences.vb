@@ -13,7 +13,7 @@ Public Enum UserPreferenceTypes
     sort_childrenBy
 End Enum
 
-Partial Public Class UserPreferences2
+Partial Public Class UserPreferences
 
 #Region "  Save / Delete Row  "
 

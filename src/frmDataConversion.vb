@@ -135,7 +135,7 @@ Public Class frmDataConversion
     ''' KeyPreview is set on the form, so F1 reaches this handler even when a child control has
     ''' focus.
     ''' </summary>
-    Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmDataConversion_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         'Locates the key pressed.
         If e.KeyCode = Keys.F1 Then
             ShowHelp()
@@ -299,7 +299,6 @@ Public Class frmDataConversion
     ''' </summary>
     Private Sub PerformConversionAsync(state As Object)
         ' get MM data and build the conversion map and list of zalnevel people
-        Dim tick As Integer = 0
         Try
             _webServiceErrorDescription = String.Empty
             GetIxreLioRawData()
@@ -352,7 +351,6 @@ Public Class frmDataConversion
                                         ' MMGuardians is never empty when matching. The
                                         ' placeholder carries no external IDs.
                                         If _mmChildData(child.ChildId).MMGuardians.Count = 0 Then
-                                            tick += 1
                                             Dim mg As New jsonGuardian
                                             mg.MotherFirstName = "<missing>"
                                             mg.MotherLastName = "<missing>"
@@ -386,7 +384,7 @@ Public Class frmDataConversion
                 _conversionMap.Add(cm)
 
             Next
-            ' The pairing loops in PerformConversionComplete and SavedMappedLegacyIDs rely on this
+            ' The pairing loops in PerformConversionComplete and SaveMappedLegacyIDs rely on this
             ' order still placing each child's RecType 0 row directly before its RecType 1 row.
             _conversionMap.Sort()
 
@@ -421,7 +419,7 @@ Public Class frmDataConversion
             Exit Sub
         End If
 
-        Dim tick As Integer
+        Dim mappedChildCount As Integer
         Dim abortDuetoNoData As Boolean = False
         If _listOfChildren.Count = 0 Then
             MessageBox.Show(Me, "Web service call to IxreLio servers was successful however no data was returned for Children.  Please check your username and password for this IxreLio CX center.", "Import Existing IDs", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -458,9 +456,9 @@ Public Class frmDataConversion
             ' The four-step counter gives bold, plain, bold, plain. Rows 0 to 3 get bold, plain,
             ' bold, plain, so every child row (even index) is bold and every guardian row plain.
             ' RedHighlightResults uses the same cycle and must stay in step with it.
-            Dim colorByteCount As Integer = 1
+            Dim styleStep As Integer = 1
             For Each row As DataGridViewRow In GridView1.Rows
-                Select Case colorByteCount
+                Select Case styleStep
                     Case 1
                         row.DefaultCellStyle = STYLE_WHITE_BOLD
                     Case 2
@@ -470,8 +468,8 @@ Public Class frmDataConversion
                     Case 4
                         row.DefaultCellStyle = STYLE_WHITE
                 End Select
-                colorByteCount += 1
-                If colorByteCount = 5 Then colorByteCount = 1
+                styleStep += 1
+                If styleStep = 5 Then styleStep = 1
             Next
 
             lblWait1.Visible = False
@@ -530,7 +528,7 @@ Public Class frmDataConversion
                                     PC_row.PCDob = PC_row2.ChildDob.ToString("yyyy-MM-dd")
                                     PC_row.PCId = PC_row2.ChildSchoolID.ToString
                                     PC_row.IsMapped = True
-                                    tick += 1
+                                    mappedChildCount += 1
                                     ' now find the best guardian.
                                     PC_guardianLast = PC_row2.GuardianLast.Trim
                                     PC_guardianFirst = PC_row2.GuardianFirst.Trim
@@ -701,11 +699,11 @@ Public Class frmDataConversion
                 RedHighlightResults()
 
             Else
-                If tick = 0 Then
+                If mappedChildCount = 0 Then
                     StopProgressBar()
                     Dim m As String = "There were no children found in the IxreLio data for this Zalnevel school.  Please verify that the CX username and password that you used are really for this Zalnevel School."
                     MessageBox.Show(Me, m, "Import Existing IDs", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-                ElseIf (tick * 100) \ _mmChildData.Count < 10 Then
+                ElseIf (mappedChildCount * 100) \ _mmChildData.Count < 10 Then
                     Dim m As String = "Less than 10% of the Child records in the IxreLio data were actually mapped to a Zalnevel Child record.  Are you really sure that you used the correct CX username and password for the selected Zalnevel School?"
                     Dim response As DialogResult = MessageBox.Show(Me, m, "Import Existing IDs", MessageBoxButtons.YesNo, MessageBoxIcon.Warning)
                     If response = Windows.Forms.DialogResult.No Then
@@ -713,12 +711,12 @@ Public Class frmDataConversion
                         Exit Sub
                     End If
                     ' continue the save
-                    SavedMappedLegacyIDs()
+                    SaveMappedLegacyIDs()
                 Else
-                    SavedMappedLegacyIDs()
+                    SaveMappedLegacyIDs()
                 End If
 
-                ' Filled by SavedMappedLegacyIDs for children that matched but lack an external
+                ' Filled by SaveMappedLegacyIDs for children that matched but lack an external
                 ' child or family ID. Those children are not saved.
                 If _silentSaveDataErrors <> String.Empty Then
                     StopProgressBar()
@@ -798,7 +796,7 @@ Public Class frmDataConversion
     ''' Merges mapped rows into the legacy ID values already stored for the school, saves them all
     ''' and marks the school done. Runs on the UI thread.
     ''' </summary>
-    Private Sub SavedMappedLegacyIDs()
+    Private Sub SaveMappedLegacyIDs()
         Dim c As Dictionary(Of Integer, DataObjects.LegacyIDs) = StoredProcedures.GetLegacyChildIdValues(_schoolId)
 
         Dim PC_row As ConversionMap

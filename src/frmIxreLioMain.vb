@@ -198,8 +198,8 @@ Friend Class frmIxreLioMain
     Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         '' Configure Children
         Try
-            Using frmCentersConfigForm As New frmChildren
-                frmCentersConfigForm.ShowDialog(Me)
+            Using frmChildrenForm As New frmChildren
+                frmChildrenForm.ShowDialog(Me)
             End Using
         Catch ex As Exception
             MessageBox.Show(Me, "Unexpected Error: " & vbCrLf & vbCrLf & ex.Message, "Configure Children", MessageBoxButtons.OK, MessageBoxIcon.Error)

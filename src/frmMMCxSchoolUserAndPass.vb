@@ -52,7 +52,7 @@ Public Class frmMMCxSchoolUserAndPass
     ''' other result needs both boxes filled, and setting e.Cancel keeps the dialog open, so OK
     ''' cannot close it until they are.
     ''' </summary>
-    Private Sub frmMMUserAndPass_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmMMCxSchoolUserAndPass_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         If DialogResult = System.Windows.Forms.DialogResult.Cancel Then
             _userName = String.Empty
             _password = String.Empty
