@@ -69,7 +69,7 @@ Public NotInheritable Class Constants
 
     ''' <summary>Character 30</summary>
     Public Const char30 As Char = ChrW(&H1E)
-    Public Const PROBABILITY_ONE As Long = 2147483647 'this is identical to Integer.MaxValue
+    Public Const PROBABILITY_ONE As Long = Integer.MaxValue
 
     Public Const Startup_Utilities As String = "Startup_Utilities"
 #End Region

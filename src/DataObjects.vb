@@ -425,7 +425,7 @@ Friend NotInheritable Class DataObjects
                 End If
             End Get
         End Property
-        Dim _dob As Date = New Date(1900, 1, 1)
+        Dim _dob As Date = IxreLioShared.ZalnevelNullDate
         Property DOB As Date
             Get
                 Return _dob
@@ -549,7 +549,7 @@ Friend NotInheritable Class DataObjects
         Property FPEnrollDate As Date
             Get
                 If _data1 = String.Empty Then
-                    Return New DateTime(1900, 1, 1)
+                    Return IxreLioShared.ZalnevelNullDate
                 Else
                     Return CDate(_data1)
                 End If
@@ -568,12 +568,12 @@ Friend NotInheritable Class DataObjects
 
         Private _asLoadedData1 As String = String.Empty
 
-        Const dateFormat As String = "dd MMM yyyy"
+        Const dateFormat As String = Constants.UniversalDateFormat
 
         Property AsLoadedEnrollDate As Date
             Get
                 If _asLoadedData1 = String.Empty Then
-                    Return New DateTime(1900, 1, 1)
+                    Return IxreLioShared.ZalnevelNullDate
                 Else
                     Return CDate(_asLoadedData1)
                 End If

@@ -83,7 +83,7 @@ Public NotInheritable Class DatabaseHelper
     Friend Shared Function NullableDate(ByVal value As Object) As Date
         Dim result As Date
         If value Is Nothing OrElse value Is DBNull.Value Then
-            result = #1/1/1900#
+            result = Constants.NullDate
         Else
             ' Only a boxed Date is accepted; any other type throws InvalidCastException.
             result = DirectCast(value, Date)

@@ -194,7 +194,7 @@ Friend NotInheritable Class IxreLioImportData
         _currentChildFullName = (child.LastName & ", " & child.FirstName & " " & child.MiddleName).Trim
 
         ' DOB
-        If DirectCast(dr("DOB"), Date) = New Date(1900, 1, 1) Then
+        If DirectCast(dr("DOB"), Date) = IxreLioShared.ZalnevelNullDate Then
             AddErrInfo(_currentChildFullName, "Date of Birth is missing.")
         Else
             child.DateOfBirth = DirectCast(dr("DOB"), Date)
@@ -234,7 +234,7 @@ Friend NotInheritable Class IxreLioImportData
         ' Only Withdrawn, Active and Pending are assigned above. Active children pass through
         ' neither branch, so no enrollment dates are set for them.
         If child.Status = ChildInfoStatus.Withdrawn Then
-            If enrollDateCurrent > New Date(1900, 1, 1) Then
+            If enrollDateCurrent > IxreLioShared.ZalnevelNullDate Then
                 child.WithdrawnDate = enrollDateCurrent
                 child.WithdrawnDateSpecified = True
             End If
@@ -246,7 +246,7 @@ Friend NotInheritable Class IxreLioImportData
             ' long as it is no more than 7 days ahead. Example: enroll date 30 days ago and
             ' program date 3 days ahead gives the program date. A program date 10 days ahead
             ' leaves the enroll date unchanged.
-            If IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate > New Date(1900, 1, 1) _
+            If IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate > IxreLioShared.ZalnevelNullDate _
                         AndAlso enrollDateCurrent < IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate _
                         AndAlso IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate <= oneWeekFromToday _
                         Then
@@ -255,7 +255,7 @@ Friend NotInheritable Class IxreLioImportData
 
             child.EnrollmentDateCurrent = enrollDateCurrent
             child.EnrollmentDateCurrentSpecified = True
-            If enrollDateOrig > New Date(1900, 1, 1) Then
+            If enrollDateOrig > IxreLioShared.ZalnevelNullDate Then
                 child.EnrollmentDateOriginal = enrollDateOrig
                 child.EnrollmentDateOriginalSpecified = True
             Else

@@ -192,7 +192,7 @@ Friend NotInheritable Class StoredProcedures
                     If credentialInstance.PK = -1 AndAlso (Not (credentialInstance.Credential = String.Empty) Or Not (credentialInstance.Identifier = String.Empty)) Then
 
                         da.Query = "G_ExtrasData_InsertRecord"
-                        da.AddParameter("@ExtraID", 2) 'Catalog Access Credentials
+                        da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID) 'Catalog Access Credentials
                         da.AddParameter("@RecordType", recordType)
                         da.AddParameter("@SchoolID", -1)
                         da.AddParameter("@KeyValue", -1)
@@ -213,7 +213,7 @@ Friend NotInheritable Class StoredProcedures
 
                         da.Query = "G_ExtrasData_UpdateRecord"
                         da.AddParameter("@ExtraDataID", credentialInstance.PK)
-                        da.AddParameter("@ExtraID", 2) 'Catalog Access Credentials
+                        da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID) 'Catalog Access Credentials
                         da.AddParameter("@RecordType", recordType)
                         da.AddParameter("@SchoolID", -1)
                         da.AddParameter("@KeyValue", -1)
@@ -326,7 +326,7 @@ Friend NotInheritable Class StoredProcedures
         ' defaults.
         IxreLioShared.SpecialFoodProgramEnrollDate = New DataObjects.SpecialFPEnrollDate
 
-        Dim data As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(-1, 9)
+        Dim data As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(-1, IxreLioShared.RecType.RECTYPE_FP_ENROLLDATE)
 
         Dim key As String = "-1"
         Dim enrollDate As Date
@@ -351,10 +351,10 @@ Friend NotInheritable Class StoredProcedures
 
             ' #1/1/1900# means "no date". There is no delete path, and errors propagate because
             ' there is no Try.
-            If IxreLioShared.SpecialFoodProgramEnrollDate.PK = -1 AndAlso IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate <> #1/1/1900# Then
+            If IxreLioShared.SpecialFoodProgramEnrollDate.PK = -1 AndAlso IxreLioShared.SpecialFoodProgramEnrollDate.FPEnrollDate <> IxreLioShared.ZalnevelNullDate Then
 
                 da.Query = "G_ExtrasData_InsertRecord"
-                da.AddParameter("@ExtraID", 2)
+                da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
                 da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_FP_ENROLLDATE)
                 da.AddParameter("@SchoolID", -1)
                 da.AddParameter("@KeyValue", "-1")
@@ -366,7 +366,7 @@ Friend NotInheritable Class StoredProcedures
 
                 da.Query = "G_ExtrasData_UpdateRecord"
                 da.AddParameter("@ExtraDataID", IxreLioShared.SpecialFoodProgramEnrollDate.PK)
-                da.AddParameter("@ExtraID", 2)
+                da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
                 da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_FP_ENROLLDATE)
                 da.AddParameter("@SchoolID", -1)
                 da.AddParameter("@KeyValue", "-1")
@@ -392,7 +392,7 @@ Friend NotInheritable Class StoredProcedures
 
             da.CreateConnection(DatabaseHelper.GetConnectionString())
             da.Query = "G_ExtrasData_GetInfoByExtraId"
-            da.AddParameter("@ExtraID", 2)
+            da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
 
             Using dt As DataTable = da.ExecuteDataTable()
 
@@ -447,7 +447,7 @@ Friend NotInheritable Class StoredProcedures
             dataAccessLayer.CreateConnection(DatabaseHelper.GetConnectionString)
 
             dataAccessLayer.Query = "G_ExtrasData_GetInfoByExtraIdSchoolIdTypeId"
-            dataAccessLayer.AddParameter("@ExtraID", 2)
+            dataAccessLayer.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
             dataAccessLayer.AddParameter("@SchoolID", schoolId)
             dataAccessLayer.AddParameter("@RecordType", recordType)
 
@@ -532,7 +532,7 @@ Friend NotInheritable Class StoredProcedures
                             If school.Selected Then
 
                                 da.Query = "G_ExtrasData_InsertRecord"
-                                da.AddParameter("@ExtraID", 2)
+                                da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
                                 da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_SCHOOL_IS_SELECTED)
                                 da.AddParameter("@SchoolID", school.SchoolID)
                                 ' KeyValue is the SchoolID, which is what GetRegionsAndSchools
@@ -605,7 +605,7 @@ Friend NotInheritable Class StoredProcedures
                         If selector.ExtrasDataPk = -1 AndAlso selector.ExtrasDataData1 Then
 
                             da.Query = "G_ExtrasData_InsertRecord"
-                            da.AddParameter("@ExtraID", 2)
+                            da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
                             da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_CHILD_IS_SELECTED)
                             da.AddParameter("@SchoolID", schoolID)
                             da.AddParameter("@KeyValue", selector.ChildSchoolId)
@@ -654,7 +654,7 @@ Friend NotInheritable Class StoredProcedures
                 If selector.ExtrasDataPaperworkPk = -1 AndAlso selector.ExtrasDataPaperworkData1 Then
 
                     da.Query = "G_ExtrasData_InsertRecord"
-                    da.AddParameter("@ExtraID", 2)
+                    da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
                     da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_PAPERWORK_DONE)
                     da.AddParameter("@SchoolID", schoolID)
                     da.AddParameter("@KeyValue", selector.ChildSchoolId)
@@ -697,7 +697,7 @@ Friend NotInheritable Class StoredProcedures
                         childRecords(key).LegacyChildId <> String.Empty Then
 
                         da.Query = "G_ExtrasData_InsertRecord"
-                        da.AddParameter("@ExtraID", 2)
+                        da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
                         da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_LEGACY_CHILD_ID)
                         da.AddParameter("@SchoolID", schoolID)
                         da.AddParameter("@KeyValue", key)
@@ -715,7 +715,7 @@ Friend NotInheritable Class StoredProcedures
                         If childRecords(key).LegacyGuardianId <> String.Empty Then
 
                             da.Query = "G_ExtrasData_InsertRecord"
-                            da.AddParameter("@ExtraID", 2)
+                            da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
                             da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_LEGACY_GUARDIAN_ID)
                             da.AddParameter("@SchoolID", schoolID)
                             da.AddParameter("@KeyValue", key)
@@ -732,7 +732,7 @@ Friend NotInheritable Class StoredProcedures
 
                         da.Query = "G_ExtrasData_UpdateRecord"
                         da.AddParameter("@ExtraDataID", childRecords(key).PK_LegacyGuardianId)
-                        da.AddParameter("@ExtraID", 2)
+                        da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
                         da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_LEGACY_GUARDIAN_ID)
                         da.AddParameter("@SchoolID", schoolID)
                         da.AddParameter("@KeyValue", key)
@@ -763,8 +763,8 @@ Friend NotInheritable Class StoredProcedures
 
         Dim RetValue As New Dictionary(Of Integer, DataObjects.LegacyIDs)
 
-        Dim legacyChildIdRecords As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(schoolId, 5)
-        Dim legacyGuardianIdRecords As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(schoolId, 6)
+        Dim legacyChildIdRecords As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(schoolId, IxreLioShared.RecType.RECTYPE_LEGACY_CHILD_ID)
+        Dim legacyGuardianIdRecords As Dictionary(Of String, DataObjects.ExtrasDataRecord) = StoredProcedures.GetExtrasDataRecords(schoolId, IxreLioShared.RecType.RECTYPE_LEGACY_GUARDIAN_ID)
 
         Dim legacyData As DataObjects.LegacyIDs
 
@@ -877,7 +877,7 @@ Friend NotInheritable Class StoredProcedures
 
             da.CreateConnection(DatabaseHelper.GetConnectionString())
             da.Query = "G_ExtrasData_InsertRecord"
-            da.AddParameter("@ExtraID", 2)
+            da.AddParameter("@ExtraID", IxreLioShared.EXTRA_ID)
             da.AddParameter("@RecordType", IxreLioShared.RecType.RECTYPE_LEGACY_ID_DATA_SAVED)
             da.AddParameter("@SchoolID", schoolId)
             da.AddParameter("@KeyValue", schoolId)
@@ -931,7 +931,7 @@ Friend NotInheritable Class StoredProcedures
 
                         ' An enrol date of #1/1/1900# means none, so EnrollDate stays unset. Other
                         ' dates are stored as yyyy-MM-dd text.
-                        If tmpDate <> #1/1/1900# Then newChild.EnrollDate = tmpDate.ToString("yyyy-MM-dd")
+                        If tmpDate <> IxreLioShared.ZalnevelNullDate Then newChild.EnrollDate = tmpDate.ToString("yyyy-MM-dd")
 
                         childrenList.Add(newChild)
 

@@ -42,12 +42,12 @@ Friend NotInheritable Class frmCentersConfig
 
         ' Value is set before MaxDate is narrowed. A stored date outside 1/1/1900 to today + 7
         ' days would throw when it is assigned below.
-        dtEnrollmentDate.Value = #1/1/1900#
-        dtEnrollmentDate.MinDate = #1/1/1900#
+        dtEnrollmentDate.Value = ZalnevelNullDate
+        dtEnrollmentDate.MinDate = ZalnevelNullDate
         dtEnrollmentDate.MaxDate = Date.Today.AddDays(7)
 
         ' 1/1/1900 means no date is stored, so the picker stays hidden and disabled.
-        If SpecialFoodProgramEnrollDate.FPEnrollDate > #01/01/1900# Then
+        If SpecialFoodProgramEnrollDate.FPEnrollDate > ZalnevelNullDate Then
             Me.Height = _heightWithDatePicker
             dtEnrollmentDate.Enabled = True
             dtEnrollmentDate.Value = SpecialFoodProgramEnrollDate.FPEnrollDate

@@ -318,11 +318,11 @@ Friend NotInheritable Class frmCentersProcess
                     Else
                         messageOutcome = "All records were processed successfully."
                     End If
-                    Dim message As String = String.Format("Transmitted {0} IxreLio records for {1}. {2}", md.CountOfAddedRecords, schoolName, messageOutcome)
+                    Dim message As String = String.Format(IxreLioShared.EVENT_LOG_FORMAT, md.CountOfAddedRecords, schoolName, messageOutcome)
                     StoredProcedures.WriteEventLog(schoolId, message)
                 Else
                     Dim messageOutcome As String = "No records were added to the file!"
-                    Dim message As String = String.Format("Transmitted {0} IxreLio records for {1}. {2}", 0, schoolName, messageOutcome)
+                    Dim message As String = String.Format(IxreLioShared.EVENT_LOG_FORMAT, 0, schoolName, messageOutcome)
                     StoredProcedures.WriteEventLog(schoolId, message)
                 End If
             Next
@@ -774,7 +774,7 @@ Friend NotInheritable Class frmCentersProcess
         ' buttons.
         If answer <> Windows.Forms.DialogResult.No Then
             ProgBarTop.Visible = True
-            ProgBarTop.MarqueeAnimationSpeed = 14
+            ProgBarTop.MarqueeAnimationSpeed = IxreLioShared.MARQUEE_ANIMATION_SPEED
             ' The work is queued on the thread pool so the form keeps painting. Status updates
             ' come back through Invoke.
             ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf ProcessAllSchoolsAsync))

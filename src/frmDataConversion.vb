@@ -268,7 +268,7 @@ Public Class frmDataConversion
     ''' </summary>
     Private Sub StartImportProcess()
         ProgBarTop.Visible = True
-        ProgBarTop.MarqueeAnimationSpeed = 14
+        ProgBarTop.MarqueeAnimationSpeed = IxreLioShared.MARQUEE_ANIMATION_SPEED
         Label3.Enabled = False
         Label5.Enabled = False
         Label4.Enabled = False
