@@ -35,7 +35,7 @@ Public NotInheritable Class DatabaseHelper
                 If (result IsNot Nothing) Then
                     Dim Ver As String = result.ToString()
                     ' Version class doesn't like only 2 dots in the version string so modify
-                    If Ver.Split(CType(".", Char)).Length = 3 Then
+                    If Ver.Split("."c).Length = 3 Then
                         Ver &= ".0"
                     End If
                     DbVer = New Version(Ver)

@@ -76,7 +76,7 @@ Friend NotInheritable Class IxreLioImportData
         Dim center = o.CenterData(0)
         ' The suffix is appended as given. School 42 with suffix "-B" gives the InstallationId,
         ' then "-42-B".
-        center.CenterIdentifier = "" & IxreLioShared.InstallationId & "-" & _schoolId.ToString() & _subSchoolSuffix
+        center.CenterIdentifier = IxreLioShared.InstallationId & "-" & _schoolId.ToString() & _subSchoolSuffix
         center.Families = GetCenterFamilies()
 
         Return o

@@ -63,7 +63,6 @@ Records with data errors are not added to the file."
     End Function
 
     Friend Shared Function CreateCenterErrorsFileName(schoolId As Integer, centerName As String) As String
-        Dim dnow As DateTime = DateTime.Now
         Dim fileName As String = $"ERR-{centerName}{schoolId}.txt"
         Dim hyphen As Char = "-"c
         Dim period As Char = "."c

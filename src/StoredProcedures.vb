@@ -463,9 +463,9 @@ Friend NotInheritable Class StoredProcedures
                         newRecord.ExtraID = CByte(dt.Rows(i)("ExtraID").ToString)
                         newRecord.RecordType = CByte(dt.Rows(i)("RecordType").ToString)
                         newRecord.SchoolId = CInt(dt.Rows(i)("SchoolID").ToString)
-                        newRecord.KeyValue = CStr(dt.Rows(i)("KeyValue").ToString)
-                        newRecord.Data1 = CStr(dt.Rows(i)("Data1").ToString.Trim)
-                        newRecord.Data2 = CStr(dt.Rows(i)("Data2").ToString.Trim)
+                        newRecord.KeyValue = dt.Rows(i)("KeyValue").ToString
+                        newRecord.Data1 = dt.Rows(i)("Data1").ToString.Trim
+                        newRecord.Data2 = dt.Rows(i)("Data2").ToString.Trim
 
                         recList.Add(newRecord.KeyValue, newRecord)
 

@@ -254,7 +254,7 @@ Friend NotInheritable Class frmCentersConfig
 
     Private Sub Grid1_CellContentClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles GridView1.CellContentClick
         If TypeOf GridView1.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then
-            If DirectCast(GridView1.Columns(e.ColumnIndex), DataGridViewCheckBoxColumn).Name = "colSelected" Then
+            If GridView1.Columns(e.ColumnIndex).Name = "colSelected" Then
                 ' Commits the click right away instead of on leaving the cell, so AreAllSelected
                 ' and CountSelected see the new value.
                 GridView1.NotifyCurrentCellDirty(True)

@@ -623,7 +623,7 @@ Friend NotInheritable Class frmCentersProcess
             Return
         End If
         If TypeOf (GridView1.Columns(e.ColumnIndex)) Is DataGridViewCheckBoxColumn Then
-            If CType(GridView1.Columns(e.ColumnIndex), DataGridViewCheckBoxColumn).Name = "colSelected" Then
+            If GridView1.Columns(e.ColumnIndex).Name = "colSelected" Then
                 ' Commits the check box change to the bound object at once. Otherwise the grid
                 ' only commits it when the cell loses focus, and UpdateProcessBtnStatus would
                 ' read the old value.

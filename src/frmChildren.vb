@@ -213,7 +213,7 @@ Friend NotInheritable Class frmChildren
         'with the squared image do disappear
         If e.RowIndex = -1 Then Return
         If TypeOf Me.GridView1.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then
-            If DirectCast(Me.GridView1.Columns(e.ColumnIndex), DataGridViewCheckBoxColumn).Name = "colExtrasDataData1" Then
+            If Me.GridView1.Columns(e.ColumnIndex).Name = "colExtrasDataData1" Then
                 GridView1.NotifyCurrentCellDirty(True)
                 Me.GridView1.EndEdit()
                 Me.GridView1.UpdateCellValue(e.ColumnIndex, e.RowIndex)
@@ -478,12 +478,9 @@ Friend NotInheritable Class frmChildren
 
     Private Sub ApplyExistingFilter()
 
-        'save the current filter value
-        Dim tempFilter As String = _currentFilter
-
         ' Until a filter button has changed, _currentFilter is Nothing, no case matches, and row
         ' visibility is left unchanged.
-        Select Case tempFilter
+        Select Case _currentFilter
 
             Case "rbAll"
                 ShowAll()
@@ -715,7 +712,7 @@ Friend NotInheritable Class frmChildren
         ' those 5 children. Those rows stay shown until the filter is applied again.
         For Each row As DataGridViewRow In GridView1.Rows
             If row.Visible Then
-                Dim child As ZalnevelChild = CType(GridView1.Rows(row.Index).DataBoundItem, ZalnevelChild)
+                Dim child As ZalnevelChild = CType(row.DataBoundItem, ZalnevelChild)
                 child.ExtrasDataData1 = isChecked
                 child.ExtrasDataPaperworkData1 = isChecked
             End If

@@ -75,7 +75,7 @@ Friend Class frmIxreLioMain
         End If
 
         MyVersion = My.Application.Info.Version.ToString
-        lblVersion.Text = "program version: " & MyVersion.ToString
+        lblVersion.Text = "program version: " & MyVersion
 
         '' Get the Installation ID and validate
         InstallationId = GetInstallmentID()
@@ -106,10 +106,9 @@ Friend Class frmIxreLioMain
             Exit Sub
         End Try
         '' Set IsIxreLioAdmin
-        Dim ucName As String = My.Settings.AdminUserGroup
         ' Either the group named in the AdminUserGroup setting or "System Supervisor" gives admin
         ' rights. Only Configure Centers checks this flag.
-        Dim isAdmin = (ZalnevelUserInfoInstance.UserGroupName = ucName) _
+        Dim isAdmin = (ZalnevelUserInfoInstance.UserGroupName = My.Settings.AdminUserGroup) _
             OrElse (ZalnevelUserInfoInstance.UserGroupName = "System Supervisor")
         ZalnevelUserInfoInstance.IsIxreLioAdmin = isAdmin
 
