@@ -420,28 +420,28 @@ Public Class frmDataConversion
         End If
 
         Dim mappedChildCount As Integer
-        Dim abortDuetoNoData As Boolean = False
+        Dim abortDueToNoData As Boolean = False
         If _listOfChildren.Count = 0 Then
             MessageBox.Show(Me, "Web service call to IxreLio servers was successful however no data was returned for Children.  Please check your username and password for this IxreLio CX center.", "Import Existing IDs", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            abortDuetoNoData = True
+            abortDueToNoData = True
         End If
-        If Not abortDuetoNoData AndAlso _listOfGuardians.Count = 0 Then
+        If Not abortDueToNoData AndAlso _listOfGuardians.Count = 0 Then
             MessageBox.Show(Me, "Web service call to IxreLio servers was successful however no data was returned for Guardians.  Please check your username and password for this IxreLio CX center.", "Import Existing IDs", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            abortDuetoNoData = True
+            abortDueToNoData = True
         End If
         ' Unlike the two checks above, this one runs even when an earlier check already failed, so
         ' two messages can appear.
         If _listOfZalnevelPeople.Count = 0 Then
             MessageBox.Show(Me, "Web service call to IxreLio servers was successful however there are no Children configured in Zalnevel for this center.  Please recheck your School selection.", "Import Existing IDs", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            abortDuetoNoData = True
+            abortDueToNoData = True
         End If
         ' This check also guarantees a non-zero divisor for the percentage test further down.
-        If Not abortDuetoNoData AndAlso _mmChildData.Count = 0 Then
+        If Not abortDueToNoData AndAlso _mmChildData.Count = 0 Then
             MessageBox.Show(Me, "Web service call to IxreLio servers was successful however there are no Children tp process. This could be because the data records are missing external IDs.", "Import Existing IDs", MessageBoxButtons.OK, MessageBoxIcon.Error)
-            abortDuetoNoData = True
+            abortDueToNoData = True
         End If
 
-        If abortDuetoNoData Then
+        If abortDueToNoData Then
             StopProgressBar()
             Exit Sub
         End If
